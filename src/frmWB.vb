@@ -8,7 +8,7 @@ Public Class frmWB
 
     End Sub
 
-    Private Sub Form_Resize()
+    Private Sub Form_Resize() Handles Me.Resize
         On Error Resume Next
 
         ' Keeps the browser 100 pixels smaller than the form each way, so an 800x600 form gives
@@ -24,7 +24,7 @@ Public Class frmWB
 
     End Sub
 
-    Private Sub WebBrowser1_DocumentComplete(sender As Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
+    Private Sub WebBrowser1_DocumentComplete(sender As Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
         ' Errors fall through to the next statement; Err.Number gates only the debug output.
         On Error Resume Next
         ' This local hides the doc field, which is set only at the end of this method.
@@ -64,7 +64,7 @@ Public Class frmWB
 
     End Sub
 
-    Private Sub wb_NewWindow3(ByRef ppDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As Long, ByVal bstrUrlContext As String, ByVal bstrUrl As String)
+    Private Sub wb_NewWindow3(ByRef ppDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As Long, ByVal bstrUrlContext As String, ByVal bstrUrl As String) Handles WebBrowser1.NewWindow3
         Dim frm As New frmWB
 
         ' The new form handles its own page events.
@@ -80,12 +80,12 @@ Public Class frmWB
         WebBrowser1.Height = Me.Height - 100
     End Sub
 
-    Private Sub win_onload()
+    Private Sub win_onload() Handles win.Load
 
         Debug.Print("Loading " & win.Name)
     End Sub
 
-    Private Sub win_onunload()
+    Private Sub win_onunload() Handles win.Unload
 
         Debug.Print("UnLoading " & win.Name)
     End Sub
