@@ -6,14 +6,12 @@ Public Class ExtendedWebBrowser
     Inherits System.Windows.Forms.WebBrowser
 
     Private cookie As AxHost.ConnectionPointCookie
-    Private sink As WebBrowserEventSink
 
     Public Event NewWindow3(ByRef ppDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As Long, ByVal bstrUrlContext As String, ByVal bstrUrl As String)
 
     Protected Overrides Sub CreateSink()
         MyBase.CreateSink()
-        sink = New WebBrowserEventSink(Me)
-        cookie = New AxHost.ConnectionPointCookie(Me.ActiveXInstance, sink, GetType(DWebBrowserEvents2))
+        cookie = New AxHost.ConnectionPointCookie(Me.ActiveXInstance, New WebBrowserEventSink(Me), GetType(DWebBrowserEvents2))
     End Sub
 
     Protected Overrides Sub DetachSink()
