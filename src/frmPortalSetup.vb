@@ -26,7 +26,7 @@ Public Class frmPortalSetup
     Sub loadSettings()
         Try
 
-            cbxNumberOnly.Checked = GetSetting("QuickDOC", "NLM", "SendPatronNumberOnly", "")
+            cbxNumberOnly.Checked = GetSetting("QuickDOC", "NLM", "SendPatronNumberOnly", "False")
             tbxUserId.Text = GetSetting("QuickDOC", "NLM", "UserID", "")
             tbxPassword.Text = GetSetting("QuickDOC", "NLM", "Password", "")
             tbxLibId.Text = GetSetting("QuickDOC", "NLM", "LIBID", "")

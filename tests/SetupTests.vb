@@ -60,7 +60,7 @@ Public Class SetupTests
 
     <Fact>
     Sub CancelStoresNothingWhileApplyStoresAndStaysOpen()
-        SaveSetting("QuickDOC", "NLM", "SendPatronNumberOnly", "False")
+        ClearSettings()
         SaveSetting("QuickDOC", "NLM", "LIBID", "before")
         Dim frm = OpenSetup()
         Assert.Equal("before", frm.tbxLibId.Text)
