@@ -64,6 +64,7 @@ Partial Class frmPortalSetup
         Me.tbxPassword.Name = "tbxPassword"
         Me.tbxPassword.Size = New System.Drawing.Size(100, 20)
         Me.tbxPassword.TabIndex = 3
+        Me.tbxPassword.UseSystemPasswordChar = True
         '
         'Label2
         '

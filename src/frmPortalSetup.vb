@@ -28,7 +28,7 @@ Public Class frmPortalSetup
 
             cbxNumberOnly.Checked = GetSetting("QuickDOC", "NLM", "SendPatronNumberOnly", "False")
             tbxUserId.Text = GetSetting("QuickDOC", "NLM", "UserID", "")
-            tbxPassword.Text = GetSetting("QuickDOC", "NLM", "Password", "")
+            tbxPassword.Text = unprotectPassword(GetSetting("QuickDOC", "NLM", "Password", ""))
             tbxLibId.Text = GetSetting("QuickDOC", "NLM", "LIBID", "")
             tbxDaysNotNeeded.Text = GetSetting("QuickDOC", "NLM", "NNADays", "")
             tbxDoclineUrl.Text = GetSetting("QuickDOC", "NLM", "DOCLINE_HTTP", "")
@@ -43,7 +43,7 @@ Public Class frmPortalSetup
         ' The Boolean is stored as the text "True" or "False", which the load converts back.
         SaveSetting("QuickDOC", "NLM", "SendPatronNumberOnly", cbxNumberOnly.Checked)
         SaveSetting("QuickDOC", "NLM", "UserID", tbxUserId.Text)
-        SaveSetting("QuickDOC", "NLM", "Password", tbxPassword.Text)
+        SaveSetting("QuickDOC", "NLM", "Password", protectPassword(tbxPassword.Text))
         SaveSetting("QuickDOC", "NLM", "LIBID", tbxLibId.Text)
         ' Val reads only the leading number and CInt rounds it: "7 days" gives 7, "abc" gives 0,
         ' "2.5" gives 2.

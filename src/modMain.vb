@@ -81,7 +81,7 @@ Module modMain
 
         Try
             gstrUserID = GetSetting("QuickDOC", "NLM", "UserID")
-            gstrPassword = GetSetting("QuickDOC", "NLM", "Password")
+            gstrPassword = unprotectPassword(GetSetting("QuickDOC", "NLM", "Password"))
             gstrLIBID = GetSetting("QuickDOC", "NLM", "LIBID")
             gstrNNADays = GetSetting("QuickDOC", "NLM", "NNADays")
             gstrDOCLINE = GetSetting("QuickDOC", "NLM", "DOCLINE_HTTP")
@@ -100,6 +100,22 @@ Module modMain
         End If
 
         Return True
+    End Function
+
+    ''' <summary>
+    ''' The password is stored encrypted for the current user, as Base64 text.
+    ''' </summary>
+    Public Function protectPassword(ByVal strPassword As String) As String
+        Return Convert.ToBase64String(ProtectedData.Protect(Encoding.UTF8.GetBytes(strPassword), Nothing, DataProtectionScope.CurrentUser))
+    End Function
+
+    Public Function unprotectPassword(ByVal strStored As String) As String
+        Try
+            Return Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(strStored), Nothing, DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            ' A password stored before it was encrypted is still plain text.
+            Return strStored
+        End Try
     End Function
 #Region "Browser Emulation"
     Private Sub CreateBrowserKey(Optional IgnoreIDocDirective As Boolean = False)

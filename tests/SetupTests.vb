@@ -56,6 +56,11 @@ Public Class SetupTests
         Assert.Equal({"user1", "secret", "MDUNLM", "14", "docline.test", "RP"},
                      {gstrUserID, gstrPassword, gstrLIBID, gstrNNADays, gstrDOCLINE, gstrDefaultRP})
         Assert.True(gblnSendNumberOnly)
+        Assert.NotEqual("secret", GetSetting("QuickDOC", "NLM", "Password"))
+        frm = OpenSetup()
+        Assert.Equal("secret", frm.tbxPassword.Text)
+        Assert.True(frm.tbxPassword.UseSystemPasswordChar)
+        frm.Close()
     End Sub
 
     <Fact>
