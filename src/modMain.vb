@@ -62,9 +62,6 @@ Module modMain
 
     Public Function getString() As Boolean
         ' main procedure to initialize the program
-        Dim intFile As Integer
-        ' get local file name and path
-        intFile = FreeFile()
         ' get local settings
         ' set DOCLINE web addresses
         gstrIndexDocument = "https://docline.gov/docline/index.cfm"
@@ -121,7 +118,6 @@ Module modMain
     Private Sub CreateBrowserKey(Optional IgnoreIDocDirective As Boolean = False)
 
         ' Create a new key and assign the associated Browser Feature setting. Specific Browser Feature's emulation setting is not modified
-        Dim exeName As String = My.Application.Info.AssemblyName & ".exe"
         Dim setValue As String
         ' A throwaway browser control is created only to read the installed engine's major
         ' version.
